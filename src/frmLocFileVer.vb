@@ -94,7 +94,7 @@ Friend Class frmLocFileVer
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         'Return the vars
-        m_Param.Path = Common.StringUtilities.CheckPathEnding(l_strPath)
+        m_Param.Path = ElraVan.Common.StringUtilities.CheckPathEnding(l_strPath)
         If cboForceOverwrite.CheckState = CheckState.Checked Then
             m_Param.ForceOverwrite = True
         Else

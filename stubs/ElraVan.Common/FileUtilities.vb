@@ -1,0 +1,17 @@
+' Stand-in for the maker's ElraVan.Common library, which can't be had here. Written from
+' FileVer's calls into it; only the members that FileVer calls.
+Public Class FileUtilities
+
+    ''' <summary>
+    ''' Copies pSource over pDestination. True on success, False when the copy fails.
+    ''' </summary>
+    Public Function CopyFile(ByVal pSource As String, ByVal pDestination As String) As Boolean
+        Try
+            IO.File.Copy(pSource, pDestination, True)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+End Class
