@@ -35,7 +35,7 @@ Friend Class AppMain
             ' and font set below then apply only to the inserted text.
             .SelectionStart = Len(.Text)
             .SelectionLength = 0
-            If pBold Then .SelectionFont = New Font(.Font, FontStyle.Bold)
+            .SelectionFont = If(pBold, New Font(.Font, FontStyle.Bold), .Font)
             If IsNothing(pColor) Then
                 .SelectionColor = Color.Black
             Else
