@@ -32,9 +32,9 @@ Friend Class VersionCheck
         Using lClient As New Net.WebClient
             lsLatest = lClient.DownloadString(ConfigurationManager.AppSettings("UpdateUrl"))
         End Using
+        Dim lLatest As New Version(lsLatest.Trim())
         RegUtilities.SetKeyValue(cKey, "LastVersionCheck", Today.ToString(cDateFormat, CultureInfo.InvariantCulture))
 
-        Dim lLatest As New Version(lsLatest.Trim())
         Dim lCurrent As Version = GetType(VersionCheck).Assembly.GetName().Version
         If lLatest > lCurrent Then
             MsgBox(String.Format("A newer version of FileVer is available: {0} (you have {1}).", lLatest, lCurrent), MsgBoxStyle.Information)

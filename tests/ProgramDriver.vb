@@ -10,6 +10,7 @@ Friend Module ProgramDriver
 
     Friend ReadOnly ProgramFile As String = GetType(Application).Assembly.Location
     Friend ReadOnly LibraryFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "System.Resources.Extensions.dll")
+    Private mTempCount As Integer
 
     ''' <summary>
     ''' Builds the program as Main does, shows its main window, runs pTest on it and closes it.
@@ -65,10 +66,13 @@ Friend Module ProgramDriver
     End Sub
 
     ''' <summary>
-    ''' A new empty folder under the temp folder.
+    ''' A new empty folder under the tests' temp folder, which the first call of a run empties.
     ''' </summary>
     Friend Function NewFolder() As String
-        Dim lPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "FileVerTest" & Guid.NewGuid().ToString("N"))
+        Dim lRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "FileVerTests")
+        If mTempCount = 0 AndAlso IO.Directory.Exists(lRoot) Then IO.Directory.Delete(lRoot, True)
+        mTempCount += 1
+        Dim lPath As String = IO.Path.Combine(lRoot, mTempCount.ToString())
         IO.Directory.CreateDirectory(lPath)
         Return lPath
     End Function

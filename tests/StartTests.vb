@@ -5,18 +5,15 @@ Public Class StartTests
 
     <Fact>
     Public Sub Main_ShowsTheMainWindowAfterTheSplashAndExitEndsTheProgram()
-        Dim lShown As frmMain = Nothing
-        Dim lSplashGone As Boolean
+        Dim lShown As Boolean
         WhenShown("FileVer",
             Sub(f)
-                lShown = CType(f, frmMain)
-                lSplashGone = Common.SP Is Nothing
-                lShown.mnuExit.PerformClick()
+                Dim lMain As frmMain = CType(f, frmMain)
+                lShown = Common.SP Is Nothing AndAlso lMain.lstFiles.Visible AndAlso lMain.txtOut.Visible AndAlso lMain.sbInfo.Visible
+                lMain.mnuExit.PerformClick()
             End Sub)
         Common.Main()
-        Assert.True(lSplashGone)
-        Assert.True(lShown.IsDisposed OrElse Not lShown.Visible)
-        Assert.Equal("Result", lShown.grpOutput.Text)
+        Assert.True(lShown)
     End Sub
 
     <Fact>

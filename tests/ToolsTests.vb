@@ -97,7 +97,7 @@ Public Class ToolsTests
                 lForm.lstFiles.Items.Add(mOther)
                 lText = RunTool(appl, lForm.mnuToolLocFiles, "Locate Files/Versions", mTree)
                 Assert.Contains(mTree, Section(lText, "The Duplicates:", "The Copies:"))
-                Assert.Contains(IO.Path.GetDirectoryName(mSame), Section(lText, "The Copies:", "The 'NOT found' files:"))
+                Assert.Contains(vbTab & "FileVer.exe:" & vbTab & vbTab & "Ver: 1.0.0.0" & vbTab & "Size: " & New IO.FileInfo(mSame).Length & vbTab & IO.Path.GetDirectoryName(mSame), Section(lText, "The Copies:", "The 'NOT found' files:"))
 
                 Dim lMessages As New List(Of String)
                 AnswerMessage(lMessages)
