@@ -10,6 +10,8 @@ Public Class FileListTests
         Dim lFolder As String = NewFolder()
         Dim lA As String = Put(lFolder, "a.txt", "a")
         Dim lB As String = Put(lFolder, "b.txt", "b")
+        ' Mono's file dialog falls back to the Desktop folder when the one it remembers is gone.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         WithProgram(
             Sub(appl)
                 WhenShown("Select files",
