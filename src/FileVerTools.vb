@@ -312,26 +312,32 @@ Class FileVerTools
 
 
 	Private Sub UpdateFileList(pCFH As CompFileHandler, pFolderSpec As String, pAllFiles As Boolean, pForceOverwrite As Boolean)
-		If mAM.Cancel Then _
-			Exit Sub
+		Try
+			If mAM.Cancel Then _
+				Exit Sub
 
-		mAM.UpdateStatusBar("Searching in: " & pFolderSpec)
-		System.Windows.Forms.Application.DoEvents()
-		Dim lFolder As New DirectoryInfo(pFolderSpec)
+			mAM.UpdateStatusBar("Searching in: " & pFolderSpec)
+			System.Windows.Forms.Application.DoEvents()
+			Dim lFolder As New DirectoryInfo(pFolderSpec)
 
-		For Each SubDir As DirectoryInfo In lFolder.GetDirectories()
-			If mAppl.PR.BehaveNicely = Properties.YesNo.Yes Then _
-				System.Windows.Forms.Application.DoEvents()
+			For Each SubDir As DirectoryInfo In lFolder.GetDirectories()
+				If mAppl.PR.BehaveNicely = Properties.YesNo.Yes Then _
+					System.Windows.Forms.Application.DoEvents()
 
-			UpdateFileList(pCFH, SubDir.FullName, pAllFiles, pForceOverwrite)
-		Next 'SudDir folder
+				UpdateFileList(pCFH, SubDir.FullName, pAllFiles, pForceOverwrite)
+			Next 'SudDir folder
 
-		For Each lFile As FileInfo In lFolder.GetFiles()
-			If mAppl.PR.BehaveNicely = Properties.YesNo.Yes Then _
-				System.Windows.Forms.Application.DoEvents()
+			For Each lFile As FileInfo In lFolder.GetFiles()
+				If mAppl.PR.BehaveNicely = Properties.YesNo.Yes Then _
+					System.Windows.Forms.Application.DoEvents()
 
-			TheThingsToDoWithTheFile(pCFH, lFile.FullName, pAllFiles, True, pForceOverwrite)
-		Next 'File
+				TheThingsToDoWithTheFile(pCFH, lFile.FullName, pAllFiles, True, pForceOverwrite)
+			Next 'File
+		Catch ex As Exception
+			' As in the search walk, a folder that cannot be listed is reported and the parent
+			' carries on.
+			mAM.AddOutputText(ControlChars.Tab & pFolderSpec & " : " & ex.Message, False, Color.Red)
+		End Try
 	End Sub
 
 
@@ -432,16 +438,19 @@ Class FileVerTools
 						'Different file or version
 						lOverWrite = True
 
-						' Purple marks a reference that sorts below the copy, blue one that sorts
-						' above; the version decides first, the size only when the versions are
-						' equal.
-						If lCompFile.Version < lFileVerInfo.FileVersion Then
+						' Purple marks a reference older or smaller than the copy, blue one newer or
+						' larger; the version decides first, by number where both versions parse and
+						' else as text, the size only when the versions are equal.
+						Dim lVerOrder As Integer = StrComp(lCompFile.Version, lFileVerInfo.FileVersion, CompareMethod.Binary)
+						Dim lRefVer As Version = Nothing, lCopyVer As Version = Nothing
+						If Version.TryParse(lCompFile.Version, lRefVer) And Version.TryParse(lFileVerInfo.FileVersion, lCopyVer) Then lVerOrder = lRefVer.CompareTo(lCopyVer)
+						If lVerOrder < 0 Then
 							lColor = Color.Purple
-						ElseIf lCompFile.Version > lFileVerInfo.FileVersion Then
+						ElseIf lVerOrder > 0 Then
 							lColor = Color.Blue
-						ElseIf lCompFile.Size < lSize Then
+						ElseIf Val(lCompFile.Size) < Val(lSize) Then
 							lColor = Color.Purple
-						ElseIf lCompFile.Size > lSize Then
+						ElseIf Val(lCompFile.Size) > Val(lSize) Then
 							lColor = Color.Blue
 						Else
 							lColor = Color.Lime

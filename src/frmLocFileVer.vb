@@ -117,10 +117,11 @@ Friend Class frmLocFileVer
     End Sub
 
     Private Sub cmdSelectFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectFolder.Click
-        Dim fbd As New FolderBrowserDialog
-        If (fbd.ShowDialog() = DialogResult.OK) Then
-            txtPath.Text = fbd.SelectedPath
-        End If
+        Using fbd As New FolderBrowserDialog
+            If (fbd.ShowDialog() = DialogResult.OK) Then
+                txtPath.Text = fbd.SelectedPath
+            End If
+        End Using
 
     End Sub
 

@@ -376,6 +376,7 @@ Friend Class frmMain
         Dim frmAbout As New frmAbout(Me)
 
         frmAbout.ShowDialog()
+        frmAbout.Dispose()
 
     End Sub
 
@@ -509,6 +510,7 @@ Friend Class frmMain
             'Get info about the search
             frmLocFiles = New frmLocFileVer(m_Appl, frmLocFileVer.Mode.LocateFilesVersions, objParam)
             frmLocFiles.ShowDialog()
+            frmLocFiles.Dispose()
             ' The dialog fills objParam in place, so OK, Path and Search are read from it after
             ' ShowDialog returns.
             If objParam.OK = True Then
@@ -568,6 +570,7 @@ Friend Class frmMain
             'Get info about the search
             frmLocFiles = New frmLocFileVer(m_Appl, frmLocFileVer.Mode.UpdateFilesVersions, objParam)
             frmLocFiles.ShowDialog()
+            frmLocFiles.Dispose()
 
             If objParam.OK = True Then
                 With objParam
@@ -625,6 +628,7 @@ Friend Class frmMain
             'Get info about the search
             frmLoc = New frmLocFileVer(m_Appl, frmLocFileVer.Mode.PathPartSearch, objParam)
             frmLoc.ShowDialog()
+            frmLoc.Dispose()
             If objParam.OK = True Then
                 With objParam
                     m_strLastSearchPath = .Path

@@ -113,10 +113,15 @@ Public Class ToolsTests
                 Dim lForm As frmMain = appl.AM.MainForm
                 Dim lMessages As New List(Of String)
                 lForm.lstFiles.Items.Add(mProgram)
+                ' A subfolder that can no longer be listed once the walk reaches it.
+                Dim lGone As String = IO.Directory.CreateDirectory(IO.Path.Combine(mTree, "gone")).FullName
+                AddHandler lForm.ToolStripStatusLabel1.TextChanged, Sub() If lForm.ToolStripStatusLabel1.Text = "Searching in: " & lGone Then IO.Directory.Delete(lGone)
                 AnswerMessage(lMessages, "Yes")
                 Dim lText As String = RunTool(appl, lForm.mnuToolsUpdFiles, "Update Files/Versions", mTree)
                 Assert.Equal({"Are you sure you want to update files?"}, lMessages)
                 Assert.Equal(IO.File.ReadAllBytes(ProgramFile), IO.File.ReadAllBytes(mOther))
+                lForm.txtOut.Select(lText.IndexOf(vbTab & lGone & " : "), 4)
+                Assert.Equal(Color.Red, lForm.txtOut.SelectionColor)
                 Dim lCopies As String = Section(lText, "The Copies:", "The 'NOT found' files:")
                 Assert.Contains(IO.Path.GetDirectoryName(mOther) & "/" & vbCrLf & vbTab & vbTab & "Updated!", lCopies)
                 Assert.Contains(IO.Path.GetDirectoryName(mSame) & "/" & vbCrLf & vbTab & vbTab & "Skipped!", lCopies)
@@ -128,6 +133,12 @@ Public Class ToolsTests
                 Assert.DoesNotContain("Skipped!", lText)
                 Assert.Equal(IO.File.ReadAllBytes(ProgramFile), IO.File.ReadAllBytes(mSame))
                 Assert.NotEqual(#1/1/2001#, IO.File.GetLastWriteTime(mOther))
+
+                ' A reference inside the searched folder is found there too, and stays whole.
+                lForm.lstFiles.Items(0) = mSame
+                AnswerMessage(lMessages, "Yes")
+                RunTool(appl, lForm.mnuToolsUpdFiles, "Update Files/Versions", mTree, Sub(d) d.cboForceOverwrite.Checked = True)
+                Assert.Equal(IO.File.ReadAllBytes(ProgramFile), IO.File.ReadAllBytes(mSame))
             End Sub)
     End Sub
 
