@@ -307,7 +307,6 @@ Class FileVerTools
 			' carries on.
 			mAM.AddOutputText(ControlChars.Tab & p_strFolderSpec & " : " & ex.Message, False, Color.Red)
 		End Try
-		Return
 	End Sub
 
 
@@ -344,8 +343,7 @@ Class FileVerTools
 	Public Function ShowFileSystemType(pDrive As String) As String
 		' DriveFormat throws when the drive is not ready or not found; nothing here catches it.
 		Dim lDrive As New DriveInfo(pDrive)
-		Dim lFSType As String = lDrive.DriveFormat
-		Return lFSType
+		Return lDrive.DriveFormat
 	End Function
 
 
