@@ -180,7 +180,7 @@ Friend Class frmMain
     End Sub
 
     Private Sub mnuContext_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mnuContext.Opening
-        SelectListViewItem()
+        SelectFileListItem()
     End Sub
 
     Private Sub mnuFileClearAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileClearAll.Click
@@ -351,7 +351,7 @@ Friend Class frmMain
 
     End Sub
 
-    Private Sub SelectListViewItem()
+    Private Sub SelectFileListItem()
         Dim pt As Point    ' Position of the mouse pointer
         Dim pt2 As Point    ' Position of the control relative to parent window 
         Dim Item As Integer    ' ListBox Item The Mouse is over
