@@ -500,24 +500,24 @@ Class FileVerTools
 
 
 	Public Sub AddToFileList(pText As String)
-		Dim pList As System.Windows.Forms.ListBox
-		pList = mAppl.AM.MainForm.lstFiles
+		Dim lList As System.Windows.Forms.ListBox
+		lList = mAppl.AM.MainForm.lstFiles
 
 		'If there's only one in the list, it might be the 'dummy' text [No files marked for processing...]
-		If pList.Items.Count = 1 Then
+		If lList.Items.Count = 1 Then
 			'Assume first item selected
-			pList.SelectedIndex = 0
+			lList.SelectedIndex = 0
 			' ListBox.Text returns the selected item's text, which is why the first item is
 			' selected just before.
-			Dim lText As String = pList.Text
+			Dim lText As String = lList.Text
 			' Text wrapped in square brackets counts as the placeholder and is removed; any other
 			' single entry is kept.
 			If Left(lText, 1) = "[" And Right(lText, 1) = "]" Then
-				pList.Items.Clear()
+				lList.Items.Clear()
 			End If
 		End If
 
-		pList.Items.Add(pText)
+		lList.Items.Add(pText)
 	End Sub
 
 End Class
